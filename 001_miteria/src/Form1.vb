@@ -4,6 +4,22 @@ Imports System.Net
 
 Public Class Form1
 
+    ''' <summary>
+    ''' The race's course details are taken from the first trail of the trail list.
+    ''' </summary>
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim viewModel As New ViewModels.MainViewModel
+        viewModel.HandleClicked()
+        If viewModel.Categories.Count > 0 Then
+            Dim trail = viewModel.Categories(0)
+            Globals.cc = trail.CategoryId
+            Globals.course_no = trail.NumDays
+            Globals.course_name_short = trail.ShortName
+            Globals.year = trail.Year
+            Globals.course_folder = trail.CategoryName
+        End If
+    End Sub
+
     Private Sub _DownloadProgressChanged(ByVal sender As Object, _
                 ByVal e As System.Net.DownloadProgressChangedEventArgs)
 
@@ -234,7 +250,7 @@ Public Class Form1
 
                         ' The remote file name uses the same pattern as the device path, so local
                         ' and server names stay identical.
-                        Dim URL As String = "https://www.trailcourses.example/trails/courses/" & Globals.cc & "/fit/" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit"
+                        Dim URL As String = My.Settings.TrailCoursesServer & "trails/courses/" & Globals.cc & "/fit/" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit"
                         Dim client As New WebClient()
                         ' DownloadData holds the whole file in memory. A WebException here is not
                         ' caught, so courses uploaded earlier in the loop stay on the device and
@@ -258,13 +274,13 @@ Public Class Form1
 
             ' The page opens in the default browser, and Globals.course_folder selects the trail's
             ' page.
-            System.Diagnostics.Process.Start("https://www.trailcourses.example/trails/" & Globals.course_folder & "/suunto.php")
+            System.Diagnostics.Process.Start(My.Settings.TrailCoursesServer & "trails/" & Globals.course_folder & "/suunto.php")
 
         ElseIf (ListBox1.Text = "Polar V650") Or (ListBox1.Text = "Polar V800") Or (ListBox1.Text = "Grit X") Or (ListBox1.Text = "Vantage V") Or (ListBox1.Text = "Vantage V2") Then
 
             MsgBox(msg_polar)
 
-            System.Diagnostics.Process.Start("https://www.trailcourses.example/trails/" & Globals.course_folder & "/polar.php")
+            System.Diagnostics.Process.Start(My.Settings.TrailCoursesServer & "trails/" & Globals.course_folder & "/polar.php")
 
         ElseIf (ListBox1.Text = "Cyclo 500") Or (ListBox1.Text = "Cyclo 505") Then
 
@@ -288,13 +304,13 @@ Public Class Form1
 
             MsgBox(msg_wahoo)
 
-            System.Diagnostics.Process.Start("https://www.trailcourses.example/trails/" & Globals.course_folder & "/wahoo.php")
+            System.Diagnostics.Process.Start(My.Settings.TrailCoursesServer & "trails/" & Globals.course_folder & "/wahoo.php")
 
         ElseIf (ListBox1.Text = "Sigma Rox 10") Or (ListBox1.Text = "Sigma Rox 11") Or (ListBox1.Text = "Sigma Rox 12") Then
 
             MsgBox(msg_sigma)
 
-            System.Diagnostics.Process.Start("https://www.trailcourses.example/trails/" & Globals.course_folder & "/sigma.php")
+            System.Diagnostics.Process.Start(My.Settings.TrailCoursesServer & "trails/" & Globals.course_folder & "/sigma.php")
 
         End If
 

@@ -39,7 +39,7 @@ Public Class fmMain
     End Sub
 
     Private Sub bnDoWMI_Click(sender As Object, e As EventArgs)
-        Dim obj As New USB_Serial2
+        Dim obj As New USB_Serial
 
 
         If cbxDriveLetters.Text = "" Then
@@ -74,7 +74,7 @@ Public Class fmMain
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
-        Dim URLAuth As String = "https://www.miteria.example/trails/gpscourse.php?cc=" & cc
+        Dim URLAuth As String = My.Settings.MiteriaServer & "trails/gpscourse.php?cc=" & cc
         Dim gpstype As String = "&gpstype=" & DriveLetter.Text
         Dim gpspostData As String = gpstype
 
@@ -114,7 +114,7 @@ Public Class fmMain
 
         ' The ping runs before the drive check, so an offline user sees the internet message even
         ' with no drive selected. A network that blocks ICMP also lands in the offline branch.
-        If My.Computer.Network.Ping("8.8.8.8") Then
+        If My.Computer.Network.Ping(My.Settings.PingHost) Then
             If cbxDriveLetters.Text = "" Then
                 MsgBox("Hey, you forgot to select a drive letter or connect a GPS")
                 Exit Sub
@@ -129,7 +129,7 @@ Public Class fmMain
                     ' course_no. If course_no is below 1, nothing is downloaded but the success
                     ' message still appears.
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
                         ' The first two characters are the drive letter and colon, for example
                         ' "E:".
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
@@ -147,7 +147,7 @@ Public Class fmMain
                 ElseIf DriveLetter.Text = "Garmin Edge 705" Then
                     MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/tcx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/tcx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx"
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
                         My.Computer.Network.DownloadFile(
             file_to_download, devicedrive & "\Garmin\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx", "", "", True, 500, True)
@@ -158,7 +158,7 @@ Public Class fmMain
                 ElseIf DriveLetter.Text = "eTrex 10" Or DriveLetter.Text = "eTrex 20" Or DriveLetter.Text = "eTrex 20x" Or DriveLetter.Text = "eTrex 30" Or DriveLetter.Text = "eTrex 30x" Or DriveLetter.Text = "eTrex Touch 35" Or DriveLetter.Text = "GPSMAP 64" Or DriveLetter.Text = "GPSMAP 64s" Or DriveLetter.Text = "GPSMAP 78s" Or DriveLetter.Text = "Oregon 450" Or DriveLetter.Text = "Oregon 600" Or DriveLetter.Text = "Oregon 650" Or DriveLetter.Text = "Montana 600" Or DriveLetter.Text = "Montana 610" Or DriveLetter.Text = "Montana 650" Or DriveLetter.Text = "Montana 680" Or DriveLetter.Text = "Monterra" Or DriveLetter.Text = "Fenix" Or DriveLetter.Text = "Fenix 2" Then
                     MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
                         My.Computer.Network.DownloadFile(
             file_to_download, devicedrive & "\Garmin\gpx\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
@@ -170,7 +170,7 @@ Public Class fmMain
                 ElseIf DriveLetter.Text = "Cyclo 500" Or DriveLetter.Text = "Cyclo 505" Then
                     MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
                         My.Computer.Network.DownloadFile(
             file_to_download, devicedrive & "\DODGE\tracks\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
@@ -181,7 +181,7 @@ Public Class fmMain
                 ElseIf DriveLetter.Text = "Navi2Coach" Then
                     MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
                         My.Computer.Network.DownloadFile(
             file_to_download, devicedrive & "\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit", "", "", True, 500, True)
@@ -192,7 +192,7 @@ Public Class fmMain
                 ElseIf DriveLetter.Text = "Bryton Rider 330" Or DriveLetter.Text = "Bryton Rider 530" Then
                     MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
                     For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = "https://www.miteria.example/trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
                         Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
                         My.Computer.Network.DownloadFile(
             file_to_download, devicedrive & "\extrafiles\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)

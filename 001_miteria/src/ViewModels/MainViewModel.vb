@@ -21,7 +21,7 @@ Public Class MainViewModel
     Private Sub GetData()
         ' Sets the protocol process-wide for all later requests.
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-        Dim request = CType(WebRequest.Create("http://www.trails-data.example/trails/list.json"), HttpWebRequest)
+        Dim request = CType(WebRequest.Create(My.Settings.TrailsDataServer & "trails/list.json"), HttpWebRequest)
         ' GetResponse blocks and throws WebException on failure statuses.
         Dim response = CType(request.GetResponse(), HttpWebResponse)
         Dim jsonResp = New StreamReader(response.GetResponseStream()).ReadToEnd()
