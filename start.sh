@@ -12,7 +12,6 @@ mono "$server_exe" "$port" "$root/stubs" &
 server=$!
 trap 'kill $server' EXIT
 for i in $(seq 100); do (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null && break; sleep 0.2; done
-sed -i -e "s#\(name=\"PingHost\".*<value>\)[^<]*#\1127.0.0.1#" \
-    -e "s#\(name=\"[A-Za-z]*Server\".*<value>\)[^<]*#\1http://127.0.0.1:$port/#" "$bin/miteria.exe.config"
+perl -0pi -e "s#(name=\"PingHost\"[^>]*>\s*<value>)[^<]*#\${1}127.0.0.1#; s#(name=\"\w+Server\"[^>]*>\s*<value>)[^<]*#\${1}http://127.0.0.1:$port/#g" "$bin/miteria.exe.config"
 export MONO_IOMAP=all MEDIADEVICES_ROOT="${MEDIADEVICES_ROOT:-$PWD/devices}"
 if [ -n "$DISPLAY" ]; then mono "$bin/miteria.exe"; else xvfb-run -a mono "$bin/miteria.exe"; fi
