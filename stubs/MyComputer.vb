@@ -16,7 +16,7 @@ Namespace My
 
             Public Shadows Sub DownloadFile(address As String, destinationFileName As String, userName As String, password As String, showUI As Boolean, connectionTimeout As Integer, overwrite As Boolean)
                 Dim target = destinationFileName.Replace("\"c, Path.DirectorySeparatorChar)
-                Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(target)))
+                Directory.CreateDirectory(Path.GetDirectoryName(target))
                 MyBase.DownloadFile(address, target, userName, password, False, connectionTimeout, overwrite)
             End Sub
         End Class

@@ -22,9 +22,9 @@ Module Program
                     Console.WriteLine("POST " & request.RawUrl & " " & reader.ReadToEnd())
                 End Using
             Else
-                Dim file = Path.Combine(root, Uri.UnescapeDataString(request.Url.AbsolutePath).TrimStart("/"c))
-                If IO.File.Exists(file) Then
-                    Dim content = IO.File.ReadAllBytes(file)
+                Dim filePath = Path.Combine(root, Uri.UnescapeDataString(request.Url.AbsolutePath).TrimStart("/"c))
+                If File.Exists(filePath) Then
+                    Dim content = File.ReadAllBytes(filePath)
                     response.OutputStream.Write(content, 0, content.Length)
                 Else
                     response.StatusCode = 404
