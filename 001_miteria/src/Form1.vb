@@ -143,6 +143,7 @@ Public Class Form1
 
         Dim byteArray As Byte() = New System.Text.UTF8Encoding().GetBytes(postData)
 
+        request = WebRequest.Create(My.Settings.MiteriaServer & "trails/gpscourse.php?cc=" & cc & postData)
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         ' The length must be the UTF-8 byte count, which exceeds the character count for non-ASCII
@@ -156,6 +157,7 @@ Public Class Form1
                 ' Write the data to the request stream.
                 stream.Write(byteArray, 0, byteArray.Length)
             End Using
+            request.GetResponse().Close()
         Catch e1 As WebException
             Console.WriteLine(e1.Message)
             ' A typed HTTP response is only examined for ProtocolError. Other statuses may carry
@@ -231,37 +233,41 @@ Public Class Form1
 
                 MsgBox("Files will now be uploaded")
 
-                ' Every device returned is connected and written to, not only the one whose name
-                ' matched.
-                For Each device In hey
-                    device.Connect()
-                    Dim course_loop As Integer = Globals.course_no
+                Try
+                    ' Every device returned is connected and written to, not only the one whose name
+                    ' matched.
+                    For Each device In hey
+                        device.Connect()
+                        Dim course_loop As Integer = Globals.course_no
 
-                    Dim u As Integer
-                    ' Courses are numbered from 1 to Globals.course_no, so a count of 3 handles
-                    ' _D1, _D2 and _D3. A count of zero or less uploads nothing.
-                    For u = 1 To course_loop
+                        Dim u As Integer
+                        ' Courses are numbered from 1 to Globals.course_no, so a count of 3 handles
+                        ' _D1, _D2 and _D3. A count of zero or less uploads nothing.
+                        For u = 1 To course_loop
 
-                        ' An existing course file with the same name is removed first, so the
-                        ' upload replaces it.
-                        If device.FileExists("\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit") Then
-                            device.DeleteFile("\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit")
-                        End If
+                            ' An existing course file with the same name is removed first, so the
+                            ' upload replaces it.
+                            If device.FileExists("\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit") Then
+                                device.DeleteFile("\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit")
+                            End If
 
-                        ' The remote file name uses the same pattern as the device path, so local
-                        ' and server names stay identical.
-                        Dim URL As String = My.Settings.TrailCoursesServer & "trails/courses/" & Globals.cc & "/fit/" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit"
-                        Dim client As New WebClient()
-                        ' DownloadData holds the whole file in memory. A WebException here is not
-                        ' caught, so courses uploaded earlier in the loop stay on the device and
-                        ' later ones are skipped.
-                        Dim fileData As Byte() = client.DownloadData(URL)
-                        device.UploadFile(New MemoryStream(fileData), "\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit")
-                    Next
-                    ' This is shown once per device, after all of that device's courses.
-                    MsgBox("All your file have been uploaded to your " & ListBox1.Text & ", the Miteria application will now close")
+                            ' The remote file name uses the same pattern as the device path, so local
+                            ' and server names stay identical.
+                            Dim URL As String = My.Settings.TrailCoursesServer & "trails/courses/" & Globals.cc & "/fit/" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit"
+                            Dim client As New WebClient()
+                            ' DownloadData holds the whole file in memory. A WebException here ends
+                            ' the upload with the error message, so courses uploaded earlier in the
+                            ' loop stay on the device and later ones are skipped.
+                            Dim fileData As Byte() = client.DownloadData(URL)
+                            device.UploadFile(New MemoryStream(fileData), "\Primary\GARMIN\Courses\" & Globals.course_name_short & "_D" & u & "_" & Globals.year & "_course.fit")
+                        Next
+                        ' This is shown once per device, after all of that device's courses.
+                        MsgBox("All your file have been uploaded to your " & ListBox1.Text & ", the Miteria application will now close")
 
-                Next device
+                    Next device
+                Catch ex As Exception
+                    MsgBox("Ooops, something went wrong" & vbCr & ex.Message, MsgBoxStyle.Exclamation, "Error")
+                End Try
 
             Else
                 MsgBox("Fenix not connected")

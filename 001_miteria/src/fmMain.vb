@@ -88,6 +88,7 @@ Public Class fmMain
             dataStream.Write(byteArray, 0, byteArray.Length)
             dataStream.Close()
         End Using
+        request.GetResponse().Close()
 
     End Sub
 
@@ -119,88 +120,91 @@ Public Class fmMain
                 MsgBox("Hey, you forgot to select a drive letter or connect a GPS")
                 Exit Sub
             Else
+                Try
+                    'This collection of devices all take *.fit files
+                    If DriveLetter.Text = "Garmin Edge 20" Or DriveLetter.Text = "Garmin Edge 25" Or DriveLetter.Text = "Garmin Edge 130" Or DriveLetter.Text = "Garmin Edge 200" Or DriveLetter.Text = "Garmin Edge 500" Or DriveLetter.Text = "Garmin Edge 510" Or DriveLetter.Text = "Garmin Edge 520" Or DriveLetter.Text = "Garmin Edge 530" Or DriveLetter.Text = "Garmin Edge 800" Or DriveLetter.Text = "Garmin Edge 810" Or DriveLetter.Text = "Garmin Edge 820" Or DriveLetter.Text = "Garmin Edge 830" Or DriveLetter.Text = "Garmin Edge 1000" Or DriveLetter.Text = "Garmin Edge 1030" Or DriveLetter.Text = "Forerunner 920XT" Or DriveLetter.Text = "Forerunner 935" Or DriveLetter.Text = "Forerunner 935" Or DriveLetter.Text = "Fenix 3" Then
+                        ' A model that matches none of the lists falls through every branch, so
+                        ' nothing is downloaded and no message is shown.
+                        MsgBox(MsgNotice & DriveLetter.Text)
+                        ' Days are numbered from 1, which gives file names ending "_D1", "_D2" up to
+                        ' course_no. If course_no is below 1, nothing is downloaded but the success
+                        ' message still appears.
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
+                            ' The first two characters are the drive letter and colon, for example
+                            ' "E:".
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            ' The arguments are empty credentials, a progress dialog the user can
+                            ' cancel, a 500 ms timeout, and overwrite of existing files. A failed or
+                            ' cancelled download throws out of the loop to the error message, so
+                            ' later days are not fetched.
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\Garmin\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit", "", "", True, 500, True)
 
-                'This collection of devices all take *.fit files
-                If DriveLetter.Text = "Garmin Edge 20" Or DriveLetter.Text = "Garmin Edge 25" Or DriveLetter.Text = "Garmin Edge 130" Or DriveLetter.Text = "Garmin Edge 200" Or DriveLetter.Text = "Garmin Edge 500" Or DriveLetter.Text = "Garmin Edge 510" Or DriveLetter.Text = "Garmin Edge 520" Or DriveLetter.Text = "Garmin Edge 530" Or DriveLetter.Text = "Garmin Edge 800" Or DriveLetter.Text = "Garmin Edge 810" Or DriveLetter.Text = "Garmin Edge 820" Or DriveLetter.Text = "Garmin Edge 830" Or DriveLetter.Text = "Garmin Edge 1000" Or DriveLetter.Text = "Garmin Edge 1030" Or DriveLetter.Text = "Forerunner 920XT" Or DriveLetter.Text = "Forerunner 935" Or DriveLetter.Text = "Forerunner 935" Or DriveLetter.Text = "Fenix 3" Then
-                    ' A model that matches none of the lists falls through every branch, so
-                    ' nothing is downloaded and no message is shown.
-                    MsgBox(MsgNotice & DriveLetter.Text)
-                    ' Days are numbered from 1, which gives file names ending "_D1", "_D2" up to
-                    ' course_no. If course_no is below 1, nothing is downloaded but the success
-                    ' message still appears.
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
-                        ' The first two characters are the drive letter and colon, for example
-                        ' "E:".
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        ' The arguments are empty credentials, a progress dialog the user can
-                        ' cancel, a 500 ms timeout, and overwrite of existing files. A failed or
-                        ' cancelled download throws out of the loop, so later days are not
-                        ' fetched.
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\Garmin\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
+                        'This collection of devices all take *.tcx files
+                    ElseIf DriveLetter.Text = "Garmin Edge 705" Then
+                        MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/tcx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx"
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\Garmin\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx", "", "", True, 500, True)
 
-                    'This collection of devices all take *.tcx files
-                ElseIf DriveLetter.Text = "Garmin Edge 705" Then
-                    MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/tcx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx"
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\Garmin\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & ".tcx", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
+                        'This collection of devices all take *.gpx files
+                    ElseIf DriveLetter.Text = "eTrex 10" Or DriveLetter.Text = "eTrex 20" Or DriveLetter.Text = "eTrex 20x" Or DriveLetter.Text = "eTrex 30" Or DriveLetter.Text = "eTrex 30x" Or DriveLetter.Text = "eTrex Touch 35" Or DriveLetter.Text = "GPSMAP 64" Or DriveLetter.Text = "GPSMAP 64s" Or DriveLetter.Text = "GPSMAP 78s" Or DriveLetter.Text = "Oregon 450" Or DriveLetter.Text = "Oregon 600" Or DriveLetter.Text = "Oregon 650" Or DriveLetter.Text = "Montana 600" Or DriveLetter.Text = "Montana 610" Or DriveLetter.Text = "Montana 650" Or DriveLetter.Text = "Montana 680" Or DriveLetter.Text = "Monterra" Or DriveLetter.Text = "Fenix" Or DriveLetter.Text = "Fenix 2" Then
+                        MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\Garmin\gpx\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
-                    'This collection of devices all take *.gpx files
-                ElseIf DriveLetter.Text = "eTrex 10" Or DriveLetter.Text = "eTrex 20" Or DriveLetter.Text = "eTrex 20x" Or DriveLetter.Text = "eTrex 30" Or DriveLetter.Text = "eTrex 30x" Or DriveLetter.Text = "eTrex Touch 35" Or DriveLetter.Text = "GPSMAP 64" Or DriveLetter.Text = "GPSMAP 64s" Or DriveLetter.Text = "GPSMAP 78s" Or DriveLetter.Text = "Oregon 450" Or DriveLetter.Text = "Oregon 600" Or DriveLetter.Text = "Oregon 650" Or DriveLetter.Text = "Montana 600" Or DriveLetter.Text = "Montana 610" Or DriveLetter.Text = "Montana 650" Or DriveLetter.Text = "Montana 680" Or DriveLetter.Text = "Monterra" Or DriveLetter.Text = "Fenix" Or DriveLetter.Text = "Fenix 2" Then
-                    MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\Garmin\gpx\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
+                        ' This collection of devices use the *.gpx file also but save it into different locations to the Garmins
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
-                    ' This collection of devices use the *.gpx file also but save it into different locations to the Garmins
+                    ElseIf DriveLetter.Text = "Cyclo 500" Or DriveLetter.Text = "Cyclo 505" Then
+                        MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\DODGE\tracks\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
 
-                ElseIf DriveLetter.Text = "Cyclo 500" Or DriveLetter.Text = "Cyclo 505" Then
-                    MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\DODGE\tracks\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
+                    ElseIf DriveLetter.Text = "Navi2Coach" Then
+                        MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit", "", "", True, 500, True)
 
-                ElseIf DriveLetter.Text = "Navi2Coach" Then
-                    MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/fit/" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit"
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\Courses\" & course_name_short & "_D" & loop_cnt & "_" & year & "_course.fit", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
+                    ElseIf DriveLetter.Text = "Bryton Rider 330" Or DriveLetter.Text = "Bryton Rider 530" Then
+                        MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
+                        For loop_cnt = 1 To course_no
+                            Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
+                            Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
+                            My.Computer.Network.DownloadFile(
+                file_to_download, devicedrive & "\extrafiles\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
 
-                ElseIf DriveLetter.Text = "Bryton Rider 330" Or DriveLetter.Text = "Bryton Rider 530" Then
-                    MsgBox(MsgNotice & DriveLetter.Text & " click OK to continue")
-                    For loop_cnt = 1 To course_no
-                        Dim file_to_download As String = My.Settings.MiteriaServer & "trails/courses/" & cc & "/gpx/" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx"
-                        Dim devicedrive = Mid(cbxDriveLetters.Text, 1, 2)
-                        My.Computer.Network.DownloadFile(
-            file_to_download, devicedrive & "\extrafiles\" & course_name_short & "_D" & loop_cnt & "_" & year & ".gpx", "", "", True, 500, True)
+                        Next
+                        MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
 
-                    Next
-                    MsgBox("All files have been uploaded to your " & DriveLetter.Text & ", the Miteria application will now close")
-
-                End If
+                    End If
+                Catch ex As Exception
+                    MsgBox("Ooops, something went wrong" & vbCr & ex.Message, MsgBoxStyle.Exclamation, "Error")
+                End Try
 
             End If
 

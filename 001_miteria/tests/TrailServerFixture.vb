@@ -13,6 +13,7 @@ Public Class TrailServerFixture
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "miteria-tests-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly Url As String
+    Public ReadOnly Output As New Collections.Concurrent.ConcurrentQueue(Of String)
     Private ReadOnly server As Process
 
     Public Sub New()
@@ -36,7 +37,11 @@ Public Class TrailServerFixture
         probe.Stop()
         Dim started As New ManualResetEventSlim
         server = New Process With {.StartInfo = New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TrailServer.exe") & """ " & port & " """ & Root & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}}
-        AddHandler server.OutputDataReceived, Sub(sender, e) started.Set()
+        AddHandler server.OutputDataReceived,
+            Sub(sender, e)
+                Output.Enqueue(e.Data)
+                started.Set()
+            End Sub
         server.Start()
         server.BeginOutputReadLine()
         Assert.True(started.Wait(30000), "TrailServer did not start")

@@ -128,6 +128,15 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub NextReportsADayThatFailsToDownload()
+        Dim drive = DriveStep(0, "Garmin Edge 520")
+        drive.cbxDriveLetters.Text = "E:"
+        Globals.course_no = 3
+        Assert.Equal({"Tracks will now be copied to your Garmin Edge 520", "Ooops, something went wrong" & vbCr & "The remote server returned an error: (404) Not Found."},
+                     MessageBoxes.Answer(Sub() drive.bnDoAPI.PerformClick()))
+    End Sub
+
+    <Fact>
     Public Sub NextWithoutADriveOnlyWarns()
         Dim drive = DriveStep(0, "Garmin Edge 520")
         Assert.Equal({"Hey, you forgot to select a drive letter or connect a GPS"}, MessageBoxes.Answer(Sub() drive.bnDoAPI.PerformClick()))
@@ -148,6 +157,14 @@ Public Class WizardTests
         drive.Button2.PerformClick()
         Assert.True(miteria.My.MyProject.Forms.Form1.Visible)
         Assert.False(drive.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub PostdataPostsTheChosenModel()
+        Dim form = ChooseModel(0, "Garmin Edge 520")
+        form.Button1.Visible = True
+        form.Button1.PerformClick()
+        Assert.True(Threading.SpinWait.SpinUntil(Function() server.Output.Contains("POST /trails/gpscourse.php?cc=5&gpstype=Garmin%20Edge%20520 &gpstype=Garmin Edge 520"), 5000), String.Join(vbLf, server.Output))
     End Sub
 
     <Fact>

@@ -25,6 +25,7 @@ Public Class MainViewModel
         ' GetResponse blocks and throws WebException on failure statuses.
         Dim response = CType(request.GetResponse(), HttpWebResponse)
         Dim jsonResp = New StreamReader(response.GetResponseStream()).ReadToEnd()
+        response.Close()
         Dim parsed = JsonHelper.ToClass(Of Response(Of Category))(jsonResp, CType(Nothing, JsonSerializerSettings))
         Dim cats As IList(Of Category)
         ' A missing or empty result keeps the current list instead of clearing it.
