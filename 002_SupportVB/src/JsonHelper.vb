@@ -23,11 +23,11 @@ Public Module JsonHelper
     ''' Converts a raw JSON string into a class of type "T"
     ''' </summary>
     Public Function ToClass(Of T)(data As String, Optional jsonSettings As JsonSerializerSettings = Nothing) As T
-        Dim result As Object = Nothing
+        Dim result As T = Nothing
         ' Null or empty text gives the default of T without calling the parser.
         If Not String.IsNullOrEmpty(data) Then
             result = If(jsonSettings Is Nothing, JsonConvert.DeserializeObject(Of T)(data), JsonConvert.DeserializeObject(Of T)(data, jsonSettings))
         End If
-        Return CType(result, T)
+        Return result
     End Function
 End Module

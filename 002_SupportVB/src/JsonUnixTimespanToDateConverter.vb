@@ -11,15 +11,15 @@ Public NotInheritable Class JsonUnixTimespanToDateConverter
     End Function
 
     Public Overrides Function ReadJson(reader As JsonReader, objectType As Type, existingValue As Object, serializer As JsonSerializer) As Object
-        Dim aResult As Integer = 0
+        Dim seconds As Integer = 0
         ' Both numeric and string tokens pass through Convert.ToString, but only whole numbers
         ' parse.
-        If Int32.TryParse(Convert.ToString(reader.Value), aResult) Then
+        If Int32.TryParse(Convert.ToString(reader.Value), seconds) Then
             ' A positive value counts seconds from now, so 3600 gives an hour after the current
             ' UTC time. Zero and negative values give DateTime.MaxValue.
-            Return If(aResult > 0, (DateTime.UtcNow + New TimeSpan(0, 0, aResult)), DateTime.MaxValue)
+            Return If(seconds > 0, DateTime.UtcNow + New TimeSpan(0, 0, seconds), DateTime.MaxValue)
         Else
-            Return If(objectType Is GetType(TimeSpan), Nothing, Nothing)
+            Return Nothing
         End If
     End Function
 
