@@ -1,4 +1,3 @@
-Imports Newtonsoft.Json
 Imports Support.VB
 Imports System.ComponentModel
 Imports System.IO
@@ -26,16 +25,14 @@ Public Class MainViewModel
         Dim response = CType(request.GetResponse(), HttpWebResponse)
         Dim jsonResp = New StreamReader(response.GetResponseStream()).ReadToEnd()
         response.Close()
-        Dim parsed = JsonHelper.ToClass(Of Response(Of Category))(jsonResp, CType(Nothing, JsonSerializerSettings))
-        Dim cats As IList(Of Category)
+        Dim parsed = JsonHelper.ToClass(Of Response(Of Category))(jsonResp)
         ' A missing or empty result keeps the current list instead of clearing it.
         If ((parsed IsNot Nothing) AndAlso
             (parsed.Results IsNot Nothing) AndAlso
             (parsed.Results.Count > 0)) Then
-            cats = parsed.Results
             Categories.Clear()
-            For i = 0 To cats.Count - 1
-                Categories.Add(cats(i))
+            For i = 0 To parsed.Results.Count - 1
+                Categories.Add(parsed.Results(i))
             Next
         End If
     End Sub
