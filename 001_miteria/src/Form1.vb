@@ -139,7 +139,7 @@ Public Class Form1
         Dim request As WebRequest
         ' The selected model name becomes the gpstype form field. It is empty when no model is
         ' selected.
-        Dim postData As String = "&gpstype=" + (ListBox1.Text)
+        Dim postData As String = "&gpstype=" + ListBox1.Text
 
         Dim byteArray As Byte() = New System.Text.UTF8Encoding().GetBytes(postData)
 
@@ -217,33 +217,31 @@ Public Class Form1
             Dim devices As IEnumerable(Of MediaDevice) = MediaDevice.GetDevices()
             ' This second enumeration is used for the upload loop. The first one only serves the
             ' presence check.
-            Dim hey As IEnumerable(Of MediaDevice) = MediaDevice.GetDevices()
+            Dim uploadDevices As IEnumerable(Of MediaDevice) = MediaDevice.GetDevices()
 
-            Dim condition = 0
+            Dim fenixFound = 0
 
             For Each device In devices
                 ' Contains is case-sensitive, so only friendly names holding lowercase "fenix"
                 ' count.
                 If (device.FriendlyName.Contains("fenix")) Then
-                    condition = 1
+                    fenixFound = 1
                 End If
             Next
 
-            If (condition = 1) Then
+            If (fenixFound = 1) Then
 
                 MsgBox("Files will now be uploaded")
 
                 Try
                     ' Every device returned is connected and written to, not only the one whose name
                     ' matched.
-                    For Each device In hey
+                    For Each device In uploadDevices
                         device.Connect()
-                        Dim course_loop As Integer = Globals.course_no
-
                         Dim u As Integer
                         ' Courses are numbered from 1 to Globals.course_no, so a count of 3 handles
                         ' _D1, _D2 and _D3. A count of zero or less uploads nothing.
-                        For u = 1 To course_loop
+                        For u = 1 To Globals.course_no
 
                             ' An existing course file with the same name is removed first, so the
                             ' upload replaces it.

@@ -76,10 +76,9 @@ Public Class fmMain
 
         Dim URLAuth As String = My.Settings.MiteriaServer & "trails/gpscourse.php?cc=" & cc
         Dim gpstype As String = "&gpstype=" & DriveLetter.Text
-        Dim gpspostData As String = gpstype
 
         Dim request As WebRequest = WebRequest.Create(URLAuth & gpstype)
-        Dim byteArray As Byte() = New UTF8Encoding().GetBytes(gpspostData)
+        Dim byteArray As Byte() = New UTF8Encoding().GetBytes(gpstype)
         request.Method = "POST"
         request.ContentType = "application/x-www-form-urlencoded"
         request.ContentLength = byteArray.Length
@@ -106,11 +105,9 @@ Public Class fmMain
 
     Private Sub bnDoAPI_Click_1(sender As Object, e As EventArgs) Handles bnDoAPI.Click
 
-        Dim obj As New USB_Serial
-
         ' This replaces the process-wide protocol setting, so every later request in the process
         ' uses TLS 1.2 only. On .NET Framework 4.5, TLS 1.2 is not enabled by default.
-        ServicePointManager.SecurityProtocol = (SecurityProtocolType.Tls12)
+        ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim MsgNotice As String = "Tracks will now be copied to your "
 
         ' The ping runs before the drive check, so an offline user sees the internet message even
